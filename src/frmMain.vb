@@ -26,19 +26,13 @@ Public Class frmMain
 
         Dim Players As Integer
 
-        Dim BoraConcLoc As Integer
-        Dim IronConcLoc As Integer
-        Dim GermConcLoc As Integer
-
         Dim TempValue As String
         Dim ValueCounter As Integer
         ' Get Settings from .def file
         ' We need number of records, unique game seed!, the .xy filename.
 
         Universesize(0) = 10000
-        Universesize(1) = 10000
         Dim MaxX As Integer = 0
-        Dim MaxY As Integer = 0
         Dim NoOfPlanets = 0
         Dim PlanetProperties(,) As Integer
         AttemptNo = 0
@@ -86,6 +80,12 @@ Public Class frmMain
             AttemptNo += 1
             ' This starts as a pass, and any failed check below clears it.
             FoundMatch = True
+            ' The Y bounds and the lowest concentrations start afresh each attempt.
+            Universesize(1) = 10000
+            Dim MaxY As Integer = 0
+            Dim BoraConcLoc As Integer = 0
+            Dim IronConcLoc As Integer = 0
+            Dim GermConcLoc As Integer = 0
 
             Try
                 ' UInt32 arithmetic is overflow-checked in VB, so incrementing past the maximum
@@ -104,6 +104,8 @@ Public Class frmMain
                 Records(1) = RandomString & RandomSeed
 
                 Dim objWriter As System.IO.StreamWriter = System.IO.File.CreateText(txtSetupFile.Text)
+                ' The lines end as the file is split, on vbNewLine, whatever the platform.
+                objWriter.NewLine = vbNewLine
                 For Each Locator As String In Records
                     objWriter.WriteLine(Locator)
                 Next
@@ -359,7 +361,7 @@ Public Class frmMain
 
 
                         Dim Dist As Integer = Math.Sqrt((Math.Abs(I_W - J_W) * Math.Abs(I_W - J_W)) + (Math.Abs(I_H - J_H) * Math.Abs(I_H - J_H)))
-                        If MinDistance = 0 Then
+                        If j = 0 Then
                             MinDistance = Dist
                             MinDistanceLoc = j
                         Else
