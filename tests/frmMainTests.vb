@@ -51,7 +51,8 @@ Public Class frmMainTests
         Ticker.Stop()
     End Sub
 
-    ' Clicks Generate and returns the texts of the message boxes that it shows.
+    ' Clicks Generate and returns the texts of the message boxes that it shows (Mono's message box
+    ' keeps its text in msgbox_text).
     Private Function Generate() As List(Of String)
         Dim Messages As New List(Of String)
         WhileModal(AddressOf CType(Main.Controls("ButGenerate"), Button).PerformClick,
