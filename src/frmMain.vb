@@ -120,7 +120,8 @@ Public Class frmMain
             Dim HostProcess As New System.Diagnostics.Process
 
             Dim HostStartInfo As New System.Diagnostics.ProcessStartInfo
-            HostStartInfo.Arguments = "-a " & txtSetupFile.Text
+            ' The setup file is quoted so that a path with spaces stays one argument.
+            HostStartInfo.Arguments = "-a """ & txtSetupFile.Text & """"
             HostStartInfo.FileName = txtExecutable.Text
             HostStartInfo.WorkingDirectory = System.IO.Path.GetDirectoryName(txtExecutable.Text)
             HostStartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -258,7 +259,7 @@ Public Class frmMain
                         Else
                             'Home planet is stored as run length encoding with index of planet name, = start of planets in this galaxy (starmap file) order.
                             Dim HomeWorldCode As Integer = buffer2(PlanetRecordStart + 2) + (buffer2(PlanetRecordStart + 2 + 1) And 3) * 256
-                            Dim HomeWorldOwner As Integer = buffer2(PlanetRecordStart + 2 + 1) / 8
+                            Dim HomeWorldOwner As Integer = buffer2(PlanetRecordStart + 2 + 1) \ 8
                             ' Bit 7 of payload byte 2 marks a homeworld.
                             If (buffer2(PlanetRecordStart + 2 + 2) And 128) = 0 Then
 
@@ -389,8 +390,8 @@ Public Class frmMain
                 For I As Integer = 0 To Players - 1
 
                     ' The text is converted to a number for the comparison. Non-numeric text
-                    ' throws, and the empty catch leaves FoundMatch unchanged, so that check has
-                    ' no effect.
+                    ' throws, and the catch clears FoundMatch, so an unchecked universe never
+                    ' passes.
                     If HomePlanets(I, 4) < txtMinDistance.Text Then FoundMatch = False
                     If HomePlanets(I, 4) > txtMaxDistance.Text Then FoundMatch = False
 
@@ -405,7 +406,7 @@ Public Class frmMain
                 If MaxDist - MinDist > txtDistanceRange.Text Then FoundMatch = False
 
             Catch
-
+                FoundMatch = False
 
             End Try
 
@@ -428,7 +429,7 @@ Public Class frmMain
                 If MaxPlanets - MinPlanets > txtPlanetRange.Text Then FoundMatch = False
 
             Catch
-
+                FoundMatch = False
 
             End Try
 
@@ -451,7 +452,7 @@ Public Class frmMain
                 If MaxCentre - MinCentre > txtCentreRange.Text Then FoundMatch = False
 
             Catch
-
+                FoundMatch = False
 
             End Try
 
@@ -463,7 +464,7 @@ Public Class frmMain
                 If BoraConcLoc < txtMinBora.Text Or BoraConcLoc > txtMaxBora.Text Then FoundMatch = False
                 If GermConcLoc < txtMinGerm.Text Or GermConcLoc > txtMaxGerm.Text Then FoundMatch = False
             Catch
-
+                FoundMatch = False
 
             End Try
 

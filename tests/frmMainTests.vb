@@ -10,7 +10,8 @@ Public Class frmMainTests
     Implements IDisposable
 
     Private ReadOnly Main As New frmMain
-    Private ReadOnly WorkFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    ' The folder's name has a space, as a setup file's path may.
+    Private ReadOnly WorkFolder As String = Path.Combine(Path.GetTempPath(), "Stars " & Path.GetRandomFileName())
     Private ReadOnly SetupFile As String = Path.Combine(WorkFolder, "sample.def")
 
     ' A shown frmMain that runs the stand-in generator on a copy of stubs/sample.def, from the
@@ -145,7 +146,9 @@ Public Class frmMainTests
                                        CType(Main.Controls("butCancel"), Button).PerformClick()
                                    End Sub
         Canceller.Start()
-        Assert.Equal({"No Match found"}, Generate())
+        Dim Messages As List(Of String) = Generate()
+        Canceller.Stop()
+        Assert.Equal({"No Match found"}, Messages)
         Assert.InRange(Seed(), 1001, 1050)
     End Sub
 
@@ -173,7 +176,8 @@ Public Class frmMainTests
 
     <Fact>
     Public Sub Generate_CountsAHomeworldAsClosestToItsOwner()
-        ' Planets at X 1000, 1010 and 1100 on one line; the homeworlds are the first and last.
+        ' Planets at X 1000, 1010 and 1100 on one line; the homeworlds are the first and last, the
+        ' second owned by player 2 (payload byte 1 is 8, with bit 2 also set).
         Dim Xy(88 + 12 - 1) As Byte
         Dim Steps As Integer() = {0, 10, 90}
         For i As Integer = 0 To 2
@@ -181,12 +185,13 @@ Public Class frmMainTests
         Next
         File.WriteAllBytes(Path.Combine(WorkFolder, "sample.xy"), Xy)
         File.WriteAllBytes(Path.Combine(WorkFolder, "sample.hst"),
-                           {8, 52, 0, 0, 128, 0, 0, 50, 50, 50, 8, 52, 2, 8, 128, 0, 0, 50, 50, 50})
+                           {8, 52, 0, 0, 128, 0, 0, 50, 50, 50, 8, 52, 2, 12, 128, 0, 0, 50, 50, 50})
         ' A generator that leaves the files as they are.
         Main.Controls("txtExecutable").Text = "/bin/true"
         Generate()
         Dim Lines As String() = Split(Status(), vbNewLine)
         Assert.EndsWith("they have 2 planets closest to them", Lines(3))
+        Assert.StartsWith("Nearest HW to player 2's HW is 100ly", Lines(4))
         Assert.EndsWith("they have 1 planets closest to them", Lines(4))
     End Sub
 End Class
