@@ -219,28 +219,28 @@ Public Class frmMain
             'Array to hold the location of home planets.
             Dim HomePlanets(Players, 6) As Integer
 
-            Dim BuildingObserverCount As Integer
-            Dim PlanetCode
+            Dim PlayerRecordNo As Integer
             Dim RecordLength
+            Dim RecordType
 
-            Dim PlanetRecordStart = 0
-            BuildingObserverCount = 0
-            ' The loop stops once fewer than two bytes remain for a header.
-            Do While PlanetRecordStart < filelength - 2
+            Dim RecordStart = 0
+            PlayerRecordNo = 0
+            ' The loop stops once two bytes or fewer remain.
+            Do While RecordStart < filelength - 2
                 ' The header is 16 bits little-endian. The low 10 bits give the payload byte count
                 ' and the high 6 bits give the type. For example, bytes 0x0E 0x34 give 14 bytes of
                 ' type 13.
-                PlanetCode = ((buffer2(PlanetRecordStart) + buffer2(PlanetRecordStart + 1) * 256) Mod 1024)
-                RecordLength = ((buffer2(PlanetRecordStart) + buffer2(PlanetRecordStart + 1) * 256) \ 1024)
+                RecordLength = ((buffer2(RecordStart) + buffer2(RecordStart + 1) * 256) Mod 1024)
+                RecordType = ((buffer2(RecordStart) + buffer2(RecordStart + 1) * 256) \ 1024)
 
-                Select Case RecordLength
+                Select Case RecordType
                     Case 6
                         ' Type-6 records are counted in file order starting at 1, so combo index 0
                         ' ("None") never matches. A match changes payload byte 30 and rewrites the
                         ' whole .hst file.
-                        BuildingObserverCount += 1
-                        If BuildingObserverCount = cmbObserver.SelectedIndex Then
-                            buffer2(PlanetRecordStart + 2 + 30) = 127
+                        PlayerRecordNo += 1
+                        If PlayerRecordNo = cmbObserver.SelectedIndex Then
+                            buffer2(RecordStart + 2 + 30) = 127
                             Try
 
 
@@ -255,13 +255,13 @@ Public Class frmMain
                     Case 13
 
                         ' Records with payload byte 1 at 128 or above are skipped.
-                        If buffer2(PlanetRecordStart + 2 + 1) >= 128 Then
+                        If buffer2(RecordStart + 2 + 1) >= 128 Then
                         Else
                             'Home planet is stored as run length encoding with index of planet name, = start of planets in this galaxy (starmap file) order.
-                            Dim HomeWorldCode As Integer = buffer2(PlanetRecordStart + 2) + (buffer2(PlanetRecordStart + 2 + 1) And 3) * 256
-                            Dim HomeWorldOwner As Integer = buffer2(PlanetRecordStart + 2 + 1) \ 8
+                            Dim HomeWorldCode As Integer = buffer2(RecordStart + 2) + (buffer2(RecordStart + 2 + 1) And 3) * 256
+                            Dim HomeWorldOwner As Integer = buffer2(RecordStart + 2 + 1) \ 8
                             ' Bit 7 of payload byte 2 marks a homeworld.
-                            If (buffer2(PlanetRecordStart + 2 + 2) And 128) = 0 Then
+                            If (buffer2(RecordStart + 2 + 2) And 128) = 0 Then
 
                                 'Planet is not a homeworld
                             Else
@@ -270,9 +270,9 @@ Public Class frmMain
                                 HomePlanets(HomeWorldOwner, 0) = HomeWorldCode
                                 ' The three concentrations follow a variable field whose size
                                 ' DecodeLength derives from payload byte 4.
-                                HomePlanets(HomeWorldOwner, 1) = buffer2(PlanetRecordStart + 2 + 5 + DecodeLength(buffer2(PlanetRecordStart + 2 + 4)))
-                                HomePlanets(HomeWorldOwner, 2) = buffer2(PlanetRecordStart + 2 + 6 + DecodeLength(buffer2(PlanetRecordStart + 2 + 4)))
-                                HomePlanets(HomeWorldOwner, 3) = buffer2(PlanetRecordStart + 2 + 7 + DecodeLength(buffer2(PlanetRecordStart + 2 + 4)))
+                                HomePlanets(HomeWorldOwner, 1) = buffer2(RecordStart + 2 + 5 + DecodeLength(buffer2(RecordStart + 2 + 4)))
+                                HomePlanets(HomeWorldOwner, 2) = buffer2(RecordStart + 2 + 6 + DecodeLength(buffer2(RecordStart + 2 + 4)))
+                                HomePlanets(HomeWorldOwner, 3) = buffer2(RecordStart + 2 + 7 + DecodeLength(buffer2(RecordStart + 2 + 4)))
 
                                 Dim RRW As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 0)
                                 Dim RRH As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 1)
@@ -307,7 +307,7 @@ Public Class frmMain
                         End If
                 End Select
                 ' Skip the 2-byte header plus the payload.
-                PlanetRecordStart = PlanetRecordStart + 2 + PlanetCode
+                RecordStart = RecordStart + 2 + RecordLength
             Loop
             'For each homeworld, we need to find the nearest planets to each homeworld.
 
