@@ -12,13 +12,13 @@ Public Class frmMain
     ''' </summary>
     Private Sub ButGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButGenerate.Click
         Dim Records As String()
-        Dim SetupFileText As StreamReader
-        Dim Location As String
+        Dim SetupFileReader As StreamReader
+        Dim SetupFileText As String
 
         Dim FileName As String = txtSetupFile.Text
 
         Dim RandomSeed As UInt32 = Int(Rnd() * 65536 * 65536)
-        Dim RandomString As String = ""
+        Dim SeedPrefix As String = ""
         Dim Universesize(1) As Integer
 
 
@@ -39,9 +39,9 @@ Public Class frmMain
 
 
         Try
-            SetupFileText = File.OpenText(txtSetupFile.Text)
-            Location = SetupFileText.ReadToEnd
-            Records = Split(Location, vbNewLine)
+            SetupFileReader = File.OpenText(txtSetupFile.Text)
+            SetupFileText = SetupFileReader.ReadToEnd
+            Records = Split(SetupFileText, vbNewLine)
 
             'Split up Line 1 to modify game seed
             ValueCounter = 0
@@ -50,13 +50,13 @@ Public Class frmMain
             ' "a b c 12345" gives prefix "a b c " and seed 12345.
             For Each TempValue In Split(Records(1), " ")
                 ValueCounter += 1
-                If ValueCounter < 4 Then RandomString = RandomString & TempValue & " "
+                If ValueCounter < 4 Then SeedPrefix = SeedPrefix & TempValue & " "
             Next
             If ValueCounter = 4 And IsNumeric(TempValue) Then
                 RandomSeed = Int(TempValue)
             End If
 
-            SetupFileText.Close()
+            SetupFileReader.Close()
 
             'Deep breath - Now get the name of the stars file
             Players = Records(3)
@@ -101,13 +101,13 @@ Public Class frmMain
 
                 ' The .def file is rewritten before every run so each attempt makes a different
                 ' universe.
-                Records(1) = RandomString & RandomSeed
+                Records(1) = SeedPrefix & RandomSeed
 
                 Dim objWriter As System.IO.StreamWriter = System.IO.File.CreateText(txtSetupFile.Text)
                 ' The lines end as the file is split, on vbNewLine, whatever the platform.
                 objWriter.NewLine = vbNewLine
-                For Each Locator As String In Records
-                    objWriter.WriteLine(Locator)
+                For Each Record As String In Records
+                    objWriter.WriteLine(Record)
                 Next
                 objWriter.Close()
 
