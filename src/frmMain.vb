@@ -154,30 +154,30 @@ Public Class frmMain
 
                     ' Planet records start at byte 84. The low three bytes are read little-endian
                     ' and the fourth is ignored.
-                    Dim orec As UInt32 = 0
-                    orec = orec + buffer(84 + i * 4)
-                    orec = orec + buffer(85 + i * 4) * 256
-                    orec = orec + buffer(86 + i * 4) * 65536
+                    Dim PlanetRecord As UInt32 = 0
+                    PlanetRecord = PlanetRecord + buffer(84 + i * 4)
+                    PlanetRecord = PlanetRecord + buffer(85 + i * 4) * 256
+                    PlanetRecord = PlanetRecord + buffer(86 + i * 4) * 65536
 
 
                     If i = 0 Then
                         ' The low 10 bits are an X step from the previous planet, with the first
                         ' offset from 1000. X never decreases, e.g. steps 12 then 5 give 1012 and
                         ' 1017. Universesize(0) ends as the smallest X.
-                        PlanetProperties(i, 0) = 1000 + (orec And 1023)
+                        PlanetProperties(i, 0) = 1000 + (PlanetRecord And 1023)
                         Universesize(0) = PlanetProperties(i, 0)
                         MaxX = PlanetProperties(i, 0)
                     Else
 
-                        PlanetProperties(i, 0) = PlanetProperties(i - 1, 0) + (orec And 1023)
+                        PlanetProperties(i, 0) = PlanetProperties(i - 1, 0) + (PlanetRecord And 1023)
                         If MaxX < PlanetProperties(i, 0) Then MaxX = PlanetProperties(i, 0)
 
                     End If
 
                     ' Bits 10 to 21 are Y, shifted down by 1024, so Y ranges from 0 to 4095. For
-                    ' example, orec 3079 gives an X step of 7 and Y = 3. Universesize(1) starts at
+                    ' example, a record of 3079 gives an X step of 7 and Y = 3. Universesize(1) starts at
                     ' 10000 so that it ends as the smallest Y.
-                    PlanetProperties(i, 1) = ((orec And 4193280) / 1024)
+                    PlanetProperties(i, 1) = ((PlanetRecord And 4193280) / 1024)
                     If Universesize(1) > PlanetProperties(i, 1) Then Universesize(1) = PlanetProperties(i, 1)
                     If MaxY < PlanetProperties(i, 1) Then MaxY = PlanetProperties(i, 1)
 
@@ -274,13 +274,13 @@ Public Class frmMain
                                 HomePlanets(HomeWorldOwner, 2) = buffer2(RecordStart + 2 + 6 + DecodeLength(buffer2(RecordStart + 2 + 4)))
                                 HomePlanets(HomeWorldOwner, 3) = buffer2(RecordStart + 2 + 7 + DecodeLength(buffer2(RecordStart + 2 + 4)))
 
-                                Dim RRW As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 0)
-                                Dim RRH As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 1)
+                                Dim HomeWorldX As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 0)
+                                Dim HomeWorldY As Integer = PlanetProperties(HomePlanets(HomeWorldOwner, 0), 1)
 
 
                                 'Distance formula.
                                 'Record distance difference from universe centre.
-                                HomePlanets(HomeWorldOwner, 6) = Math.Sqrt((Math.Abs(RRW - UniverseCentre(0)) * Math.Abs(RRW - UniverseCentre(0))) + (Math.Abs(RRH - UniverseCentre(1)) * Math.Abs(RRH - UniverseCentre(1))))
+                                HomePlanets(HomeWorldOwner, 6) = Math.Sqrt((Math.Abs(HomeWorldX - UniverseCentre(0)) * Math.Abs(HomeWorldX - UniverseCentre(0))) + (Math.Abs(HomeWorldY - UniverseCentre(1)) * Math.Abs(HomeWorldY - UniverseCentre(1))))
 
 
                                 ' The lowest concentration among homeworlds is kept for each
