@@ -83,9 +83,9 @@ Public Class frmMain
             ' The Y bounds and the lowest concentrations start afresh each attempt.
             Universesize(1) = 10000
             Dim MaxY As Integer = 0
-            Dim BoraConcLoc As Integer = 0
-            Dim IronConcLoc As Integer = 0
-            Dim GermConcLoc As Integer = 0
+            Dim LowestBoraConc As Integer = 0
+            Dim LowestIronConc As Integer = 0
+            Dim LowestGermConc As Integer = 0
 
             Try
                 ' UInt32 arithmetic is overflow-checked in VB, so incrementing past the maximum
@@ -286,22 +286,22 @@ Public Class frmMain
                                 ' The lowest concentration among homeworlds is kept for each
                                 ' mineral. Zero means not yet set, so a real zero is replaced by
                                 ' the next value.
-                                If IronConcLoc = 0 Then
-                                    IronConcLoc = HomePlanets(HomeWorldOwner, 1)
+                                If LowestIronConc = 0 Then
+                                    LowestIronConc = HomePlanets(HomeWorldOwner, 1)
                                 Else
-                                    If IronConcLoc > HomePlanets(HomeWorldOwner, 1) Then IronConcLoc = HomePlanets(HomeWorldOwner, 1)
+                                    If LowestIronConc > HomePlanets(HomeWorldOwner, 1) Then LowestIronConc = HomePlanets(HomeWorldOwner, 1)
                                 End If
 
-                                If BoraConcLoc = 0 Then
-                                    BoraConcLoc = HomePlanets(HomeWorldOwner, 2)
+                                If LowestBoraConc = 0 Then
+                                    LowestBoraConc = HomePlanets(HomeWorldOwner, 2)
                                 Else
-                                    If BoraConcLoc > HomePlanets(HomeWorldOwner, 2) Then BoraConcLoc = HomePlanets(HomeWorldOwner, 2)
+                                    If LowestBoraConc > HomePlanets(HomeWorldOwner, 2) Then LowestBoraConc = HomePlanets(HomeWorldOwner, 2)
                                 End If
 
-                                If GermConcLoc = 0 Then
-                                    GermConcLoc = HomePlanets(HomeWorldOwner, 3)
+                                If LowestGermConc = 0 Then
+                                    LowestGermConc = HomePlanets(HomeWorldOwner, 3)
                                 Else
-                                    If GermConcLoc > HomePlanets(HomeWorldOwner, 3) Then GermConcLoc = HomePlanets(HomeWorldOwner, 3)
+                                    If LowestGermConc > HomePlanets(HomeWorldOwner, 3) Then LowestGermConc = HomePlanets(HomeWorldOwner, 3)
                                 End If
                             End If
                         End If
@@ -460,9 +460,9 @@ Public Class frmMain
             Try
                 ' The mineral checks test the lowest homeworld concentration found for each
                 ' mineral.
-                If IronConcLoc < txtMinIron.Text Or IronConcLoc > txtMaxIron.Text Then FoundMatch = False
-                If BoraConcLoc < txtMinBora.Text Or BoraConcLoc > txtMaxBora.Text Then FoundMatch = False
-                If GermConcLoc < txtMinGerm.Text Or GermConcLoc > txtMaxGerm.Text Then FoundMatch = False
+                If LowestIronConc < txtMinIron.Text Or LowestIronConc > txtMaxIron.Text Then FoundMatch = False
+                If LowestBoraConc < txtMinBora.Text Or LowestBoraConc > txtMaxBora.Text Then FoundMatch = False
+                If LowestGermConc < txtMinGerm.Text Or LowestGermConc > txtMaxGerm.Text Then FoundMatch = False
             Catch
                 FoundMatch = False
 
@@ -473,7 +473,7 @@ Public Class frmMain
                 ' latest one.
                 lblStatus.Text = lblStatus.Text & "Universe Size=" & Universesize(0) & "," & Universesize(1) & " to " & MaxX & "," & MaxY & vbNewLine
                 lblStatus.Text = lblStatus.Text & "Universe Centre=" & UniverseCentre(0) & "," & UniverseCentre(1) & vbNewLine
-                lblStatus.Text = lblStatus.Text & "Iron=" & IronConcLoc & ",Bora=" & BoraConcLoc & ",Germ=" & GermConcLoc & vbNewLine
+                lblStatus.Text = lblStatus.Text & "Iron=" & LowestIronConc & ",Bora=" & LowestBoraConc & ",Germ=" & LowestGermConc & vbNewLine
                 For Player As Integer = 0 To Players - 1
                     lblStatus.Text = lblStatus.Text & "Nearest HW to player " & Player + 1 & "'s HW is " & HomePlanets(Player, 4) & "ly (" & HomePlanets(Player, 6) & "ly from Centre) and they have " & HomePlanets(Player, 5) & " planets closest to them" & vbNewLine
                 Next
