@@ -579,10 +579,10 @@ Public Class frmMain
     Public Sub LoadSettings()
 
         Try
-            Dim BuildSettings As New DataSet
-            BuildSettings.ReadXml(Application.StartupPath & "\StarsUS.xml")
+            Dim SettingsDS As New DataSet
+            SettingsDS.ReadXml(Application.StartupPath & "\StarsUS.xml")
 
-            Dim tempRow As DataRow = BuildSettings.Tables("Settings").Rows(0)
+            Dim tempRow As DataRow = SettingsDS.Tables("Settings").Rows(0)
 
             txtExecutable.Text = tempRow("ExecutableName")
 
