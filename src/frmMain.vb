@@ -117,7 +117,7 @@ Public Class frmMain
 
 
             'Regardless of whether you need to form a new map - the Universe Centre  will change.
-            Dim HostProcess As New System.Diagnostics.Process
+            Dim HostProcess As System.Diagnostics.Process
 
             Dim HostStartInfo As New System.Diagnostics.ProcessStartInfo
             ' The setup file is quoted so that a path with spaces stays one argument.
